@@ -48,6 +48,7 @@ Public Class Form1
         System.IO.Directory.CreateDirectory("C:\settings") 'create settings directory
         Dim savesector As New System.IO.FileStream("C:\settings\settings.ini", FileMode.Create)
         Dim sw As New System.IO.StreamWriter(savesector)
+        sw.NewLine = vbCrLf
         sw.WriteLine("Position")
         sw.WriteLine(Me.Location.X)
         sw.WriteLine(Me.Location.Y)
@@ -116,7 +117,7 @@ Public Class Form1
 
         numv = 0
         open = Nothing
-        open = wholestock.Split(vbCrLf)
+        open = wholestock.Split(New String() {vbCrLf}, StringSplitOptions.None)
 
         countopen = open.Count
 
