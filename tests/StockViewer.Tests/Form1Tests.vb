@@ -101,19 +101,13 @@ Public Class Form1Tests
     Public Sub OpenPositionAndStartGoToTheSavedPlace()
         Dim form As Form1 = Shown()
         form.Location = New Point(120, 80)
+        Menu(form, "OpenPositionToolStripMenuItem")
+        Assert.Equal(New Point(120, 80), form.Location)
         Menu(form, "SavePositionToolStripMenuItem")
         form.Location = New Point(300, 200)
         Menu(form, "OpenPositionToolStripMenuItem")
         Assert.Equal(New Point(120, 80), form.Location)
         Assert.Equal(New Point(120, 80), Shown().Location)
-    End Sub
-
-    <Fact>
-    Public Sub OpenPositionWithoutSettingsLeavesTheWindow()
-        Dim form As Form1 = Shown()
-        form.Location = New Point(300, 200)
-        Menu(form, "OpenPositionToolStripMenuItem")
-        Assert.Equal(New Point(300, 200), form.Location)
     End Sub
 
     <Fact>
