@@ -78,9 +78,9 @@ Public Class Form1
             Dim Position As Integer
             Dim reader As New StreamReader("C:\settings\settings.ini")
             Dim setdat As String = reader.ReadToEnd
+            reader.Close()
             Dim dat() As String = setdat.Split(vbCrLf)
             Me.Location = New Point(dat(1), dat(2))
-            reader.Close()
         Catch ex As Exception
 
         End Try
@@ -117,7 +117,7 @@ Public Class Form1
 
         numv = 0
         open = Nothing
-        open = wholestock.Split(New String() {vbCrLf}, StringSplitOptions.None)
+        open = wholestock.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
 
         countopen = open.Count
 
@@ -140,9 +140,9 @@ Public Class Form1
     End Sub
 
     Sub stockbrowse(ByVal stock As String)
-        ' Files written by Button4 begin with a separator, so a list holding one symbol splits
-        ' into two entries: an empty one and the symbol.
-        If open.Count = 2 Then
+        ' Files written by Button4 begin with a separator; the empty entries are dropped when the
+        ' list is opened, so a list holding one symbol has one entry.
+        If open.Count = 1 Then
             MsgBox("Please add one more stocks to the watchlist.")
 
         Else
@@ -194,8 +194,12 @@ Next1:
             savesector.Close()
             reader.Close()
         Catch ex As Exception
-            ' Any failure is taken to mean the folder is missing; the whole append is retried
-            ' after creating it.
+            ' A failure while the folder is missing is retried once after creating it; any other
+            ' failure is shown.
+            If System.IO.Directory.Exists("C:\settings") Then
+                MsgBox(ex.Message)
+                Exit Sub
+            End If
             System.IO.Directory.CreateDirectory("C:\settings")
             GoTo Next1
         End Try
@@ -218,6 +222,7 @@ Next1:
         ' With no resolver, external DTDs and entities in the feed are not fetched.
         rssDoc.XmlResolver = Nothing
         rssDoc.Load(rssStream)
+        response.Close()
         rssItems = rssDoc.SelectNodes("rss/channel/item")
         Dim y As Integer
 

@@ -56,6 +56,12 @@ Public Class Form1Tests
         dialog.Controls.OfType(Of Button).First(Function(button) button.Text = "Open").PerformClick()
     End Sub
 
+    ' Closes a message box and returns its text.
+    Private Shared Function Dismiss(ByVal box As Form) As String
+        Dismiss = box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+        box.Controls.OfType(Of Button).First.PerformClick()
+    End Function
+
     <Fact>
     Public Sub StartRunsLoadToItsEndAndUsEnablesScrolling()
         Dim form As Form1 = Shown()
@@ -82,6 +88,11 @@ Public Class Form1Tests
             Find(Of Button)(form, "Button4").PerformClick()
         Next
         Assert.Equal(vbCrLf & "AAPL" & vbCrLf & "MSFT", File.ReadAllText("C:\settings\tech.stxt"))
+        Find(Of TextBox)(form, "TextBox3").Text = "a/b"
+        Dim message As String = Nothing
+        Answer(Sub(box) message = Dismiss(box))
+        Find(Of Button)(form, "Button4").PerformClick()
+        Assert.Contains("b.stxt", message)
     End Sub
 
     <Fact>
@@ -123,19 +134,19 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub OpenWatchlistBrowsesTheListWithinItsBounds()
-        File.WriteAllText("C:\settings\tech.stxt", vbCrLf & "AAPL" & vbCrLf & "MSFT")
+        File.WriteAllText("C:\settings\tech.stxt", vbCrLf & "AAPL" & vbCrLf & "MSFT" & vbCrLf & "GOOG")
         Dim form As Form1 = Shown()
         Answer(Sub(dialog) Pick(dialog, "C:\settings\tech.stxt"))
         Menu(form, "OpenWatchlistToolStripMenuItem")
         Dim label As Label = Find(Of Label)(form, "Label1"), news As TextBox = Find(Of TextBox)(form, "TextBox4")
         Assert.Equal("1/3", label.Text)
-        Find(Of Button)(form, "Button3").PerformClick()
-        Assert.Equal("2/3", label.Text)
         Assert.Equal("Apple adds two subscription tiers to its services bundle." & vbCrLf &
                      "Component makers see higher orders ahead of the holiday quarter." & vbCrLf, news.Text)
         Find(Of Button)(form, "Button3").PerformClick()
-        Assert.Equal("3/3", label.Text)
+        Assert.Equal("2/3", label.Text)
         Assert.StartsWith("Microsoft's cloud unit", news.Text)
+        Find(Of Button)(form, "Button3").PerformClick()
+        Assert.Equal("3/3", label.Text)
         Find(Of Button)(form, "Button3").PerformClick()
         Assert.Equal("3/3", label.Text)
         For Each expected As String In {"2/3", "1/3", "1/3"}
@@ -150,10 +161,7 @@ Public Class Form1Tests
         Dim form As Form1 = Shown()
         Dim message As String = Nothing
         Answer(Sub(dialog) Pick(dialog, "C:\settings\one.stxt"),
-               Sub(box)
-                   message = box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
-                   box.Controls.OfType(Of Button).First.PerformClick()
-               End Sub)
+               Sub(box) message = Dismiss(box))
         Menu(form, "OpenWatchlistToolStripMenuItem")
         Assert.Equal("Please add one more stocks to the watchlist.", message)
         Assert.Null(Find(Of PictureBox)(form, "PictureBox1").Image)
