@@ -124,7 +124,7 @@ Public Class Form1
 
         ' Shows a 1-based position against the total entry count, e.g. "1/3".
         Label1.Text = (numv + 1) & "/" & countopen
-        stockbrowse(open(0))
+        stockbrowse(open.FirstOrDefault)
 
     End Sub
 
@@ -141,8 +141,8 @@ Public Class Form1
 
     Sub stockbrowse(ByVal stock As String)
         ' Files written by Button4 begin with a separator; the empty entries are dropped when the
-        ' list is opened, so a list holding one symbol has one entry.
-        If open.Count = 1 Then
+        ' list is opened, so a list holding one symbol has one entry, and one with none has none.
+        If open.Count < 2 Then
             MsgBox("Please add one more stocks to the watchlist.")
 
         Else
