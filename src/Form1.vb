@@ -73,7 +73,7 @@ Public Class Form1
         End Try
     End Sub
 
-    Sub loaddd()
+    Sub loadposition()
         Try
             Dim Position As Integer
             Dim reader As New StreamReader("C:\settings\settings.ini")
@@ -87,7 +87,7 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        loaddd()
+        loadposition()
         ' Matches the designer's Silver BackColor, so the form background is see-through.
         Me.TransparencyKey = Color.Silver
         Glass.SetGlass(Me)
