@@ -58,7 +58,6 @@ Public Class Form1
 
     Private Sub OpenPositionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenPositionToolStripMenuItem.Click
         Try
-            Dim Position As Integer
             Dim reader As New StreamReader("C:\settings\settings.ini")
             Dim setdat As String = reader.ReadToEnd
             reader.Close()
@@ -75,7 +74,6 @@ Public Class Form1
 
     Sub loadposition()
         Try
-            Dim Position As Integer
             Dim reader As New StreamReader("C:\settings\settings.ini")
             Dim setdat As String = reader.ReadToEnd
             reader.Close()
