@@ -46,14 +46,14 @@ Public Class Form1
 
 
         System.IO.Directory.CreateDirectory("C:\settings") 'create settings directory
-        Dim savesector As New System.IO.FileStream("C:\settings\settings.ini", FileMode.Create)
-        Dim sw As New System.IO.StreamWriter(savesector)
+        Dim stream As New System.IO.FileStream("C:\settings\settings.ini", FileMode.Create)
+        Dim sw As New System.IO.StreamWriter(stream)
         sw.NewLine = vbCrLf
         sw.WriteLine("Position")
         sw.WriteLine(Me.Location.X)
         sw.WriteLine(Me.Location.Y)
         sw.Close()
-        savesector.Close()
+        stream.Close()
     End Sub
 
     Private Sub OpenPositionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenPositionToolStripMenuItem.Click
@@ -107,11 +107,11 @@ Public Class Form1
         Dim filename As String
         Dim wholestock As String
         filename = OpenFileDialog1.FileName
-        Dim savesector As New System.IO.FileStream(filename, FileMode.Open)
-        Dim reader As New StreamReader(savesector)
+        Dim stream As New System.IO.FileStream(filename, FileMode.Open)
+        Dim reader As New StreamReader(stream)
         wholestock = reader.ReadToEnd
         reader.Close()
-        savesector.Close()
+        stream.Close()
 
         numv = 0
         open = Nothing
@@ -178,18 +178,18 @@ Public Class Form1
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 Next1:
         Try
-            Dim savesector As New System.IO.FileStream("C:\settings\" & TextBox3.Text & ".stxt", FileMode.OpenOrCreate)
-            Dim sw As New System.IO.StreamWriter(savesector)
+            Dim stream As New System.IO.FileStream("C:\settings\" & TextBox3.Text & ".stxt", FileMode.OpenOrCreate)
+            Dim sw As New System.IO.StreamWriter(stream)
             ' The reader and writer share one stream, so the old contents must be read before the
             ' position is reset and the write begins.
-            Dim reader As New StreamReader(savesector)
+            Dim reader As New StreamReader(stream)
             Dim existing As String = reader.ReadToEnd
             ' OpenOrCreate does not truncate. The whole list is rewritten from the start, and it
             ' only grows, so no old bytes are left past the end.
-            savesector.Position = 0
+            stream.Position = 0
             sw.Write(existing & vbCrLf & TextBox1.Text)
             sw.Close()
-            savesector.Close()
+            stream.Close()
             reader.Close()
         Catch ex As Exception
             ' A failure while the folder is missing is retried once after creating it; any other
