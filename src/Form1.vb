@@ -97,7 +97,7 @@ Public Class Form1
     'open file
 
     Private open() As String
-    Private numv As Integer = 0
+    Private stockindex As Integer = 0
     Private countopen As Integer
 
     Private Sub OpenWatchlistToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenWatchlistToolStripMenuItem.Click
@@ -113,7 +113,7 @@ Public Class Form1
         reader.Close()
         stream.Close()
 
-        numv = 0
+        stockindex = 0
         open = Nothing
         open = wholestock.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
 
@@ -121,17 +121,17 @@ Public Class Form1
 
 
         ' Shows a 1-based position against the total entry count, e.g. "1/3".
-        Label1.Text = (numv + 1) & "/" & countopen
+        Label1.Text = (stockindex + 1) & "/" & countopen
         stockbrowse(open.FirstOrDefault)
 
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' numv stays between 0 and open.Count - 1. Button2 keeps the lower bound.
-        If open IsNot Nothing AndAlso numv < open.Count - 1 Then
-            numv += 1
-            stockbrowse(open(numv))
-            Label1.Text = (numv + 1) & "/" & countopen
+        ' stockindex stays between 0 and open.Count - 1. Button2 keeps the lower bound.
+        If open IsNot Nothing AndAlso stockindex < open.Count - 1 Then
+            stockindex += 1
+            stockbrowse(open(stockindex))
+            Label1.Text = (stockindex + 1) & "/" & countopen
 
         End If
 
@@ -166,10 +166,10 @@ Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If numv > 0 Then
-            numv -= 1
-            stockbrowse(open(numv))
-            Label1.Text = (numv + 1) & "/" & countopen
+        If stockindex > 0 Then
+            stockindex -= 1
+            stockbrowse(open(stockindex))
+            Label1.Text = (stockindex + 1) & "/" & countopen
 
 
         End If
